@@ -20,19 +20,23 @@ Friend Module Harness
     End Sub
 
     ''' <summary>Runs xclip; its own output goes to pipes so that the copy it leaves behind holds none of the runner's.</summary>
-    Private Function Xclip(ByVal aArguments As String, Optional ByVal aInput As String = Nothing) As String
-        Dim lInfo As New ProcessStartInfo("xclip", aArguments)
+    Private Function Run(ByVal aProgram As String, ByVal aArguments As String) As Process
+        Dim lInfo As New ProcessStartInfo(aProgram, aArguments)
         lInfo.UseShellExecute = False
         lInfo.RedirectStandardInput = True
         lInfo.RedirectStandardOutput = True
         lInfo.RedirectStandardError = True
-        Using lProcess As Process = Process.Start(lInfo)
+        Return Process.Start(lInfo)
+    End Function
+
+    Private Function Xclip(ByVal aArguments As String, Optional ByVal aInput As String = Nothing) As String
+        Using lProcess As Process = Run("xclip", aArguments)
             If aInput IsNot Nothing Then lProcess.StandardInput.Write(aInput)
             lProcess.StandardInput.Close()
             If aInput IsNot Nothing Then Return Nothing
-            Dim lOutput As String = lProcess.StandardOutput.ReadToEnd()
-            lProcess.WaitForExit()
-            Return lOutput
+            ' Messages are pumped meanwhile: the program may be the clipboard's owner and must answer.
+            WaitFor(Function() lProcess.HasExited)
+            Return lProcess.StandardOutput.ReadToEnd()
         End Using
     End Function
 
@@ -45,6 +49,11 @@ Friend Module Harness
     Public Function ReadByOtherProgram() As String
         Return Xclip("-o -selection clipboard")
     End Function
+
+    ''' <summary>Keys typed through the X server (xdotool's words), while the caller pumps messages.</summary>
+    Public Sub TypeKeys(ByVal aXdotoolArguments As String)
+        Run("xdotool", aXdotoolArguments).Dispose()
+    End Sub
 
     ''' <summary>The main window, shown and started as the program's start shows it.</summary>
     Public Function StartMain() As FormMain
@@ -61,3 +70,59 @@ Friend Module Harness
     End Function
 
 End Module
+
+''' <summary>
+''' Answers each modal dialog that shows while it lives: records the dialog's message (a message
+''' box's text, else its caption) in Shown and hands the dialog to the answer, which closes it.
+''' </summary>
+Friend Class DialogAnswerer
+    Implements IDisposable
+
+    Public ReadOnly Shown As New List(Of String)
+    Private ReadOnly iAnswer As Action(Of Form)
+    Private ReadOnly iSeen As New List(Of Form)
+    Private WithEvents iTimer As New Timer With {.Interval = 100}
+
+    Public Sub New(ByVal aAnswer As Action(Of Form))
+        iAnswer = aAnswer
+        iTimer.Start()
+    End Sub
+
+    Private Sub iTimer_Tick(ByVal sender As Object, ByVal e As EventArgs) Handles iTimer.Tick
+        For Each lForm As Form In Linq.Enumerable.ToArray(Linq.Enumerable.OfType(Of Form)(Application.OpenForms))
+            If lForm.Modal AndAlso lForm.Visible AndAlso Not iSeen.Contains(lForm) Then
+                iSeen.Add(lForm)
+                Dim lText As Reflection.FieldInfo = lForm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                Shown.Add(If(lText Is Nothing, lForm.Text, CStr(lText.GetValue(lForm))))
+                iAnswer(lForm)
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        iTimer.Dispose()
+    End Sub
+
+    ''' <summary>An answer that clicks the dialog's button with this text.</summary>
+    Public Shared Function Press(ByVal aButtonText As String) As Action(Of Form)
+        Return Sub(aForm) FindControl(Of Button)(aForm, Function(b) b.Text = aButtonText).PerformClick()
+    End Function
+
+    ''' <summary>An answer that types the text into the dialog's first text box (or editable list) and clicks the button.</summary>
+    Public Shared Function Enter(ByVal aText As String, ByVal aButtonText As String) As Action(Of Form)
+        Return Sub(aForm)
+                   FindControl(Of Control)(aForm, Function(c) TypeOf c Is TextBox OrElse (TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle <> ComboBoxStyle.DropDownList)).Text = aText
+                   Press(aButtonText)(aForm)
+               End Sub
+    End Function
+
+    Private Shared Function FindControl(Of T As Control)(ByVal aParent As Control, ByVal aMatch As Func(Of T, Boolean)) As T
+        For Each lChild As Control In aParent.Controls
+            If TypeOf lChild Is T AndAlso aMatch(CType(lChild, T)) Then Return CType(lChild, T)
+            Dim lFound As T = FindControl(lChild, aMatch)
+            If lFound IsNot Nothing Then Return lFound
+        Next
+        Return Nothing
+    End Function
+
+End Class

@@ -15,7 +15,7 @@ dotnet build tests/ClipLister.NET.Tests.vbproj -nologo -v q
 packages=$(dotnet nuget locals global-packages --list | sed 's/^global-packages: //')
 export MONO_IOMAP=all LD_LIBRARY_PATH="$PWD/src/bin/Debug/net48"
 set +e
-mono "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
+timeout 1500 mono "$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe" \
     tests/bin/Debug/net48/ClipLister.NET.Tests.dll -parallel none -noshadow > tests/bin/xunit.log 2>&1
 status=$?
 cat tests/bin/xunit.log
