@@ -43,6 +43,7 @@ Public Class FormMain
 
 		iFormQuickView = New FormQuickView
 		iFormQuickView.Icon = Me.Icon
+		iFormQuickView.FormMain = Me
 		iFormQuickView.Hide()
 
 		' A non-minimized saved state is applied before location and size are restored. A
@@ -224,6 +225,8 @@ Public Class FormMain
 		If iApplicationInfo.UseAutoSave Then
 			SaveHistory()
 		End If
+		' The layout and quick view settings kept since the start are written with the rest.
+		iApplicationInfo.Save()
 
 		iClipboardItems.Clear()
 		iClipboardItems = Nothing

@@ -82,6 +82,7 @@ Public Class FormQuickView
 
                 ' The setting is a whole percentage, so 75 gives an Opacity of 0.75.
                 Me.Opacity = .QuickViewOpacity / 100
+                Me.MouseTransparentMode = .QuickViewMouseTransparentMode
                 ' Writes the flag back so the default branch also stores True.
                 iApplicationInfo.QuickViewFormStatus.TopMost = TopMost
             End With

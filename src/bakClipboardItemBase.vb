@@ -633,7 +633,11 @@ Public Class ClipboardItemBitmap
     End Sub
 
     Public Overrides Sub Save(ByVal aSavePath As String)
-        Me.iValue.Save(aSavePath)
+        ' Written through a stream, so the path goes to the file system and not to GDI+, in the
+        ' format that Image.Save(path) chooses.
+        Using lStream As New FileStream(aSavePath, FileMode.Create)
+            Me.iValue.Save(lStream, Me.iValue.RawFormat)
+        End Using
     End Sub
 
     Public Overrides Function DefaultExt() As String

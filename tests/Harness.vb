@@ -19,7 +19,7 @@ Friend Module Harness
         WaitFor(Function() False, aSeconds)
     End Sub
 
-    ''' <summary>Runs xclip; its own output goes to pipes so that the copy it leaves behind holds none of the runner's.</summary>
+    ''' <summary>Starts a program with its own pipes, so that a copy it leaves behind holds none of the runner's.</summary>
     Private Function Run(ByVal aProgram As String, ByVal aArguments As String) As Process
         Dim lInfo As New ProcessStartInfo(aProgram, aArguments)
         lInfo.UseShellExecute = False
@@ -29,25 +29,30 @@ Friend Module Harness
         Return Process.Start(lInfo)
     End Function
 
-    Private Function Xclip(ByVal aArguments As String, Optional ByVal aInput As String = Nothing) As String
-        Using lProcess As Process = Run("xclip", aArguments)
+    ''' <summary>Runs a clipboard tool (xsel, xclip), pumping messages until it returns.</summary>
+    Private Function Clip(ByVal aProgram As String, ByVal aArguments As String, Optional ByVal aInput As String = Nothing) As String
+        Using lProcess As Process = Run(aProgram, aArguments)
             If aInput IsNot Nothing Then lProcess.StandardInput.Write(aInput)
             lProcess.StandardInput.Close()
-            If aInput IsNot Nothing Then Return Nothing
             ' Messages are pumped meanwhile: the program may be the clipboard's owner and must answer.
+            ' Taking the clipboard leaves a copy behind that serves it, and returns once it has.
             WaitFor(Function() lProcess.HasExited)
+            If aInput IsNot Nothing Then Return Nothing
             Return lProcess.StandardOutput.ReadToEnd()
         End Using
     End Function
 
-    ''' <summary>Another program takes the X clipboard with this text.</summary>
+    ''' <summary>
+    ''' Another program (xsel) takes the X clipboard with this text. xsel offers only the formats it
+    ''' has; xclip answers any, also Mono's own serialized one, which Mono then fails to read.
+    ''' </summary>
     Public Sub CopyByOtherProgram(ByVal aText As String)
-        Xclip("-selection clipboard", aText)
+        Clip("xsel", "-b -i", aText)
     End Sub
 
     ''' <summary>What another program reads from the X clipboard.</summary>
     Public Function ReadByOtherProgram() As String
-        Return Xclip("-o -selection clipboard")
+        Return Clip("xclip", "-o -selection clipboard")
     End Function
 
     ''' <summary>Keys typed through the X server (xdotool's words), while the caller pumps messages.</summary>
@@ -62,6 +67,17 @@ Friend Module Harness
         WaitFor(Function() lForm.sbarMain.Panels.Count > 0)
         Pump(0.3)
         Return lForm
+    End Function
+
+    ''' <summary>Opens the quick view through the main window's menu.</summary>
+    Public Function OpenQuickView(ByVal aMain As FormMain) As FormQuickView
+        aMain.mnuToolQuickView.PerformClick()
+        Return Linq.Enumerable.Last(Linq.Enumerable.OfType(Of FormQuickView)(Application.OpenForms))
+    End Function
+
+    ''' <summary>A folder beside the program, as the program names it.</summary>
+    Public Function AppFolder(ByVal ParamArray aNames() As String) As String
+        Return IO.Path.Combine(IO.Path.GetDirectoryName(GetType(FormMain).Assembly.Location), IO.Path.Combine(aNames))
     End Function
 
     Public Function TopText(ByVal aForm As FormMain) As String

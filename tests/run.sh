@@ -3,14 +3,10 @@
 # xunit's console runner. Starts its own Xvfb when no X display is set. The last line reads
 # "N passed, N failed".
 set -eu
-cd "$(dirname "$0")/.."
 if [ -z "${DISPLAY:-}" ]; then
-    Xvfb :97 -screen 0 1280x1024x24 >/dev/null 2>&1 &
-    xvfb_pid=$!
-    trap 'kill $xvfb_pid' EXIT
-    export DISPLAY=:97
-    sleep 2
+    exec xvfb-run -a -s "-screen 0 1280x1024x24" bash "$0" "$@"
 fi
+cd "$(dirname "$0")/.."
 dotnet build tests/ClipLister.NET.Tests.vbproj -nologo -v q
 packages=$(dotnet nuget locals global-packages --list | sed 's/^global-packages: //')
 export MONO_IOMAP=all LD_LIBRARY_PATH="$PWD/src/bin/Debug/net48"
