@@ -20,7 +20,7 @@ Friend Module Harness
     End Sub
 
     ''' <summary>Starts a program with its own pipes, so that a copy it leaves behind holds none of the runner's.</summary>
-    Private Function Run(ByVal aProgram As String, ByVal aArguments As String) As Process
+    Public Function Run(ByVal aProgram As String, ByVal aArguments As String) As Process
         Dim lInfo As New ProcessStartInfo(aProgram, aArguments)
         lInfo.UseShellExecute = False
         lInfo.RedirectStandardInput = True
@@ -80,6 +80,19 @@ Friend Module Harness
         Return IO.Path.Combine(IO.Path.GetDirectoryName(GetType(FormMain).Assembly.Location), IO.Path.Combine(aNames))
     End Function
 
+    ''' <summary>Writes a history file as the program keeps it (History\Text, \FileDrop), with this file time.</summary>
+    Public Function WriteHistory(ByVal aKind As String, ByVal aName As String, ByVal aContent As String, ByVal aTime As Date) As String
+        Dim lPath As String = AppFolder("History", aKind, aName)
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(lPath))
+        IO.File.WriteAllText(lPath, aContent)
+        IO.File.SetLastWriteTime(lPath, aTime)
+        Return lPath
+    End Function
+
+    Public Function ItemTexts(ByVal aMain As FormMain) As List(Of String)
+        Return Linq.Enumerable.ToList(Linq.Enumerable.Select(Linq.Enumerable.OfType(Of ClipboardItem)(aMain.ClipboardList.Items), Function(aItem) aItem.Text))
+    End Function
+
     Public Function TopText(ByVal aForm As FormMain) As String
         If aForm.ClipboardList.Items.Count = 0 Then Return Nothing
         Return CType(aForm.ClipboardList.Items(0), ClipboardItem).Text
@@ -110,7 +123,9 @@ Friend Class DialogAnswerer
                 iSeen.Add(lForm)
                 Dim lText As Reflection.FieldInfo = lForm.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
                 Shown.Add(If(lText Is Nothing, lForm.Text, CStr(lText.GetValue(lForm))))
-                iAnswer(lForm)
+                ' Answered after this tick, so that a dialog the answer opens gets a tick of its own.
+                Dim lDialog As Form = lForm
+                lForm.BeginInvoke(New MethodInvoker(Sub() iAnswer(lDialog)))
             End If
         Next
     End Sub

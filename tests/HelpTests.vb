@@ -20,4 +20,19 @@ Public Class HelpTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub AboutShowsTheVersionAndTheCopyright()
+        Dim lMain As FormMain = Track(StartMain())
+        Dim lShown() As String = Nothing
+        Using New DialogAnswerer(Sub(aForm)
+                                     With CType(aForm, FormAbout)
+                                         lShown = {.AppVer.Text, .Copyrigh1.Text, .LinkWeb.Text, .LinkMail.Text}
+                                         .ButtonOK.PerformClick()
+                                     End With
+                                 End Sub)
+            lMain.mnuHelpAbout.PerformClick()
+        End Using
+        Assert.Equal({MyApplication.GetVersion(), "Copyright (c) 2004-2009 selrifen", "http://cliptool.example/author/", "author@cliptool.example"}, lShown)
+    End Sub
+
 End Class

@@ -15,9 +15,12 @@ Public MustInherit Class UiTest
 
     Protected Sub New()
         IO.File.Delete(MyApplication.AppPath() & MyApplication.XMLFileName)
+        ' Reload takes every setting from the file (here: the defaults) but these two.
         Settings.Reload()
-        If IO.Directory.Exists(MyApplication.AppPath() & "History") Then
-            IO.Directory.Delete(MyApplication.AppPath() & "History", True)
+        Settings.UseClipboardChainCheck = True
+        Settings.ClipboardChainCheckInterval = 10000000
+        If IO.Directory.Exists(AppFolder("History")) Then
+            IO.Directory.Delete(AppFolder("History"), True)
         End If
     End Sub
 
