@@ -1,18 +1,6 @@
 Public Class EntryTests
     Inherits UiTest
 
-    ''' <summary>A main window whose history holds, newest first: the clipboard at start, then the texts given.</summary>
-    Private Function StartWithTexts(ByVal ParamArray aTexts() As String) As FormMain
-        Settings.UseAutoSave = True
-        For lIndex As Integer = 0 To aTexts.Length - 1
-            WriteHistory("Text", lIndex & ".txt", aTexts(lIndex), New Date(2020, 1, 1).AddMinutes(-lIndex))
-        Next
-        CopyByOtherProgram("start")
-        Dim lMain As FormMain = Track(StartMain())
-        WaitFor(Function() TopText(lMain) = "start")
-        Return lMain
-    End Function
-
     <Fact>
     Public Sub SelectingAnEntryPreviewsItsTextOrImageAndCtrlPHidesThePane()
         Settings.UseAutoSaveBitmap = True

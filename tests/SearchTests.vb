@@ -3,15 +3,7 @@ Public Class SearchTests
 
     ''' <summary>History, newest first: start, apple, banana, cherry, apricot.</summary>
     Private Function StartWithFruit() As FormMain
-        Settings.UseAutoSave = True
-        Dim lFruit() As String = {"apple", "banana", "cherry", "apricot"}
-        For lIndex As Integer = 0 To lFruit.Length - 1
-            WriteHistory("Text", lFruit(lIndex) & ".txt", lFruit(lIndex), New Date(2020, 1, 1).AddMinutes(-lIndex))
-        Next
-        CopyByOtherProgram("start")
-        Dim lMain As FormMain = Track(StartMain())
-        WaitFor(Function() TopText(lMain) = "start")
-        Return lMain
+        Return StartWithTexts("apple", "banana", "cherry", "apricot")
     End Function
 
     <Fact>

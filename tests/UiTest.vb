@@ -29,6 +29,18 @@ Public MustInherit Class UiTest
         Return aForm
     End Function
 
+    ''' <summary>A main window whose history holds, newest first: the clipboard at start ("start"), then the texts given, read from the history folder.</summary>
+    Protected Function StartWithTexts(ByVal ParamArray aTexts() As String) As FormMain
+        Settings.UseAutoSave = True
+        For lIndex As Integer = 0 To aTexts.Length - 1
+            WriteHistory("Text", lIndex & ".txt", aTexts(lIndex), New Date(2020, 1, 1).AddMinutes(-lIndex))
+        Next
+        CopyByOtherProgram("start")
+        Dim lMain As FormMain = Track(StartMain())
+        WaitFor(Function() TopText(lMain) = "start")
+        Return lMain
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Settings.ExitAlert = False
         Settings.CloseIsMinimized = False
