@@ -1,6 +1,6 @@
 ''' <summary>
 ''' Drives the program as a user would under X: the main window started as the program starts it,
-''' the X clipboard written and read by another program (xclip), and modal dialogs answered.
+''' the X clipboard written and read by other programs (xsel, xclip), and modal dialogs answered.
 ''' </summary>
 Friend Module Harness
 

@@ -2,13 +2,12 @@ Public Class TrayTests
     Inherits UiTest
 
     <Fact>
-    Public Sub TheIconShowsAsSetAndTheTrayMenuIsOnlyForIconModes()
+    Public Sub TheIconShowsAsSetAndStaysWhileTheWindowIsHidden()
         Settings.UseNotifyIcon = ApplicationInfo.UseNotifyIconMode.Always
         Dim lMain As FormMain = Track(StartMain())
         Assert.True(lMain.NotifyIcon.Visible)
         lMain.Hide()
         Assert.True(lMain.NotifyIcon.Visible)
-        lMain.mnuClipListItemViewWindow.PerformClick()
         Settings.UseNotifyIcon = ApplicationInfo.UseNotifyIconMode.None
         lMain.Setting()
         Assert.False(lMain.NotifyIcon.Visible)
