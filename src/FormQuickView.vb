@@ -63,13 +63,13 @@ Public Class FormQuickView
                 If .QuickViewFormStatus.SaveLocation Then
                     Me.StartPosition = FormStartPosition.Manual
 
-                    ' IsNothing on these value-type fields is always False, so the saved
-                    ' values are always applied.
-                    If IsNothing(.QuickViewFormStatus.Size) = False Then
+                    ' A size never recorded (0x0) is not applied: the default size and place are used.
+                    If .QuickViewFormStatus.Size.IsEmpty = False Then
                         Me.Size = .QuickViewFormStatus.Size
-                    End If
-                    If IsNothing(.QuickViewFormStatus.Location) = False Then
                         Me.Location = .QuickViewFormStatus.Location
+                    Else
+                        Me.Size = GetDefaultSize(System.Windows.Forms.Screen.PrimaryScreen)
+                        Me.Location = GetDefaultLocation(System.Windows.Forms.Screen.PrimaryScreen)
                     End If
                     Me.TopMost = iApplicationInfo.QuickViewFormStatus.TopMost
                 Else

@@ -42,8 +42,13 @@ Public Class QuickViewTests
 
     <Fact>
     Public Sub TheQuickViewIsPutWhereItWasWhenRecordPositionIsOn()
+        Settings.QuickViewFormStatus.SaveLocation = True
+        ' Nothing recorded yet: the default size, at the bottom right.
+        Dim lDefault As FormQuickView = OpenQuickView(Track(StartMain()))
+        Dim lArea As Rectangle = Screen.PrimaryScreen.WorkingArea
+        Assert.Equal(240, Math.Min(lDefault.Width, lDefault.Height))
+        Assert.Equal(New Point(lArea.Width - lDefault.Width, lArea.Height - lDefault.Height), lDefault.Location)
         With Settings.QuickViewFormStatus
-            .SaveLocation = True
             .Location = New Point(110, 120)
             .Size = New Size(300, 200)
         End With
