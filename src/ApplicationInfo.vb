@@ -46,9 +46,9 @@ Public Class ApplicationInfo
             Dim FileStream As System.IO.FileStream = Nothing
             Try
                 XMLSerializer = New System.Xml.Serialization.XmlSerializer(GetType(ApplicationInfo))
-                ' This constructor opens with read/write access. A read-only or locked file
-                ' therefore fails here and falls back to defaults.
-                FileStream = New System.IO.FileStream(XMLPath, System.IO.FileMode.Open)
+                ' Opened for reading only, so a read-only file is read too. A locked file fails
+                ' here and falls back to defaults.
+                FileStream = New System.IO.FileStream(XMLPath, System.IO.FileMode.Open, System.IO.FileAccess.Read)
                 ' Any failure, such as bad XML or an enum name that no longer exists, is
                 ' swallowed and the whole object falls back to defaults. Elements missing from
                 ' the file keep their initializer values.
@@ -103,8 +103,7 @@ Public Class ApplicationInfo
     Public Sub Reload()
         ' Values are copied into the shared instance rather than replacing it, so objects
         ' already obtained from GetInstance stay current. A new setting must be added here
-        ' too. Otherwise Reload leaves its in-memory value untouched, as happens with
-        ' UseClipboardChainCheck and ClipboardChainCheckInterval.
+        ' too. Otherwise Reload leaves its in-memory value untouched.
         Dim RAI As ApplicationInfo = XMLRead()
         With RAI
             iApplicationInfo.CloseIsMinimized = .CloseIsMinimized
@@ -144,6 +143,9 @@ Public Class ApplicationInfo
             iApplicationInfo.UseAutoSaveFileDrop = .UseAutoSaveFileDrop
             iApplicationInfo.UseAutoSaveBitmap = .UseAutoSaveBitmap
             iApplicationInfo.AutoSaveCount = .AutoSaveCount
+
+            iApplicationInfo.UseClipboardChainCheck = .UseClipboardChainCheck
+            iApplicationInfo.ClipboardChainCheckInterval = .ClipboardChainCheckInterval
         End With
         RAI = Nothing
     End Sub

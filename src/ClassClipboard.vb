@@ -250,7 +250,9 @@ Public Class ClassClipboard
     Try
       cbdata = Clipboard.GetDataObject
     Catch ex As Exception
-      If ErrCnt > 3 Then
+      If ErrCnt < 3 Then
+        ' The timer is set back first, as the retry reads and restores it itself.
+        TimerClipCheck.Enabled = isEnable
         Return GetClipboardValue(ErrCnt + 1)
       End If
 
@@ -370,6 +372,8 @@ Public Class ClassClipboard
       Dim cbi As ClassClipboardItem = GetClipboardValue()
 
       If Compare(_classClipboardItem, cbi) Then
+        ' The unchanged read is dropped; a bitmap read anew is released at once.
+        If TypeOf cbi.Value Is IDisposable Then CType(cbi.Value, IDisposable).Dispose()
         cbi.Clear()
         cbi = Nothing
       Else

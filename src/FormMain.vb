@@ -111,6 +111,8 @@ Public Class FormMain
 				Case ApplicationInfo.UseNotifyIconMode.Minimized
 					If Me.WindowState = FormWindowState.Minimized Then
 						NotifyIcon.Visible = True
+					Else
+						NotifyIcon.Visible = False
 					End If
 				Case ApplicationInfo.UseNotifyIconMode.Always
 					NotifyIcon.Visible = True
@@ -121,6 +123,8 @@ Public Class FormMain
 			End If
 			If .UseHotKey Then
 				HotKey.RegisterHotKey(.GetHotKeyModifiers, .HotKeyCode)
+			Else
+				HotKey.UnregisterHotKey()
 			End If
 			ClipboardViewer.ClipboardChainCheckInterval = .ClipboardChainCheckInterval
 			ClipboardViewer.UseClipboardChainCheck = .UseClipboardChainCheck
@@ -415,6 +419,8 @@ Public Class FormMain
 					mCount += 1
 				End If
 			Catch ex As Exception
+				' The folders were emptied before saving, so a lost entry is recorded in the log.
+				MyApplication.ErrorLogOutPut(ex)
 			End Try
 		Next
 
@@ -819,11 +825,16 @@ Public Class FormMain
 					Return True
 				End If
 			Else
-				' The text goes into a Like pattern, so *, ?, # and [ ] in it act as wildcards.
-				If CType(ClipboardList.Items(mCurrentIndex), ClipboardItem).Text Like "*" & aTargetString & "*" Then
-					ClipboardList.SelectedIndex = mCurrentIndex
-					Return True
-				End If
+				' The text goes into a Like pattern, so *, ?, # and [ ] in it act as wildcards. A
+				' pattern that Like rejects, such as an unclosed [, matches nothing.
+				Try
+					If CType(ClipboardList.Items(mCurrentIndex), ClipboardItem).Text Like "*" & aTargetString & "*" Then
+						ClipboardList.SelectedIndex = mCurrentIndex
+						Return True
+					End If
+				Catch ex As ArgumentException
+					Return False
+				End Try
 			End If
 			If mCurrentIndex = mEndIndex Then
 				Exit Do
@@ -885,11 +896,15 @@ Public Class FormMain
 	Private Sub mnuEditAutoRefresh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEditAutoRefresh.Click, mnuClipListAutoRefresh.Click
 
 		' The menu check means capture is paused. Resuming first records the current clipboard, so
-		' only the latest change made during the pause is added. If that read throws, capture
-		' stays paused.
+		' only the latest change made during the pause is added. A clipboard that can't be read
+		' (empty or unsupported) is taken as empty, as a read error is.
 		If ClipboardViewer.Enabled Then
 		Else
-			Dim mItem As ClipboardItem = ClipboardViewer.GetClipboardItem(Now())
+			Dim mItem As ClipboardItem = Nothing
+			Try
+				mItem = ClipboardViewer.GetClipboardItem(Now())
+			Catch ex As ClipboardViewerException
+			End Try
 			ClipboardViewe_ClipboardChange(sender, mItem)
 		End If
 		ClipboardViewer.Enabled = Not ClipboardViewer.Enabled

@@ -114,6 +114,7 @@ Public Class FormOptionEx
             .Items.Add(Keys.D9)
             .Items.Add(Keys.NumLock)
             .Items.Add(Keys.NumPad0)
+            .Items.Add(Keys.NumPad1)
             .Items.Add(Keys.NumPad2)
             .Items.Add(Keys.NumPad3)
             .Items.Add(Keys.NumPad4)

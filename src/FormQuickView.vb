@@ -115,13 +115,12 @@ Public Class FormQuickView
     End Function
 
     ''' <summary>
-    ''' Places the window flush with the right and bottom edges of the working area, measured
-    ''' from (0, 0).
+    ''' Places the window flush with the right and bottom edges of the working area.
     ''' </summary>
     Private Function GetDefaultLocation(ByVal aScreen As System.Windows.Forms.Screen) As System.Drawing.Point
         Return New System.Drawing.Point( _
-                (aScreen.WorkingArea.Width - Me.Width), _
-                (aScreen.WorkingArea.Height - Me.Height) _
+                (aScreen.WorkingArea.Right - Me.Width), _
+                (aScreen.WorkingArea.Bottom - Me.Height) _
                 )
     End Function
 

@@ -8,7 +8,7 @@ Public Class FormSplash
 
 	Private Function GetDefaultLocation(ByVal aScreen As Screen) As Point
 		' Bottom-right of the working area: a 1280x984 area and a 250x100 form give (1030, 884).
-		Return New Point(aScreen.WorkingArea.Width - Width, aScreen.WorkingArea.Height - Height)
+		Return New Point(aScreen.WorkingArea.Right - Width, aScreen.WorkingArea.Bottom - Height)
 	End Function
 
 	Public Sub SetMessage(ByVal text As String)

@@ -175,7 +175,7 @@ Public Class ClipboardItem
     ''' <summary>Determines whether this instance and a specified object, which must also be a ClipboardItem object, have the same value.</summary>
     ''' <param name="obj">An ClipboardItem to compare to this instance.</param>
     ''' <returns>Returns true if the Types and Timestamps are the same; otherwise, false. Also, if obj is null (Nothing), the method returns false.</returns>
-    Public Overridable Overloads Function Equals(ByVal obj As Object) As Boolean
+    Public Overrides Function Equals(ByVal obj As Object) As Boolean
         Dim lResult As Boolean = False
         If obj Is Nothing Then
             lResult = False
@@ -744,7 +744,7 @@ Public Class ClipboardItemText
     Public Overrides Function ToString() As String
         ' Example with ShortTextLength 5: "a\tb  c\r\nd" becomes "a b  c  d", then "a b c d"
         ' (7 characters), then "a b c...".
-        Dim lAns As String = Me.iValue
+        Dim lAns As String = If(Me.iValue, String.Empty)
 
         'Tabや連続スペースを影響のない、単一スペースへ置き換える
         lAns = Regex.Replace(lAns, "(\r|\n|\t)", " ")

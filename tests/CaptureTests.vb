@@ -32,6 +32,12 @@ Public Class CaptureTests
         Assert.Equal("on resume", TopText(lMain))
         CopyByOtherProgram("after")
         Assert.True(WaitFor(Function() TopText(lMain) = "after"))
+        ' Resuming on an emptied clipboard, which can't be read.
+        lMain.mnuEditAutoRefresh.PerformClick()
+        lMain.mnuEditClipClear.PerformClick()
+        lMain.mnuEditAutoRefresh.PerformClick()
+        CopyByOtherProgram("after empty")
+        Assert.True(WaitFor(Function() TopText(lMain) = "after empty"))
     End Sub
 
     <Fact>

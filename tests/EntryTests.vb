@@ -86,6 +86,14 @@ Public Class EntryTests
     End Sub
 
     <Fact>
+    Public Sub EntriesWithTheSameContentAreEqualAlsoInSharedEqualsAndLists()
+        Dim lItems As New ArrayList From {New ClipboardItemText("same")}
+        Assert.True(ClipboardItem.Equals(New ClipboardItemText("same"), lItems(0)))
+        Assert.True(lItems.Contains(New ClipboardItemText("same")))
+        Assert.False(lItems.Contains(New ClipboardItemText("other")))
+    End Sub
+
+    <Fact>
     Public Sub ComparersOrderByTimeOrCountWithNothingFirstOrLast()
         Dim lOld As New ClipboardItemText("old", New Date(2020, 1, 1))
         Dim lNew As New ClipboardItemText("new", New Date(2021, 1, 1))

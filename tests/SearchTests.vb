@@ -10,10 +10,14 @@ Public Class SearchTests
     Public Sub SearchFindsTheNextMatchAndSaysWhenThereIsNone()
         Dim lMain As FormMain = StartWithFruit()
         lMain.ClipboardList.SelectedIndex = -1
-        Dim lTexts As New Queue(Of String)({"ap", "melon"})
+        Dim lTexts As New Queue(Of String)({"ap", "melon", "[ap"})
         Using lDialogs As New DialogAnswerer(Sub(aForm) If aForm.GetType() Is GetType(Form) Then DialogAnswerer.Enter(lTexts.Dequeue(), "OK")(aForm) Else DialogAnswerer.Press("OK")(aForm))
             lMain.mnuEditSearch.PerformClick()
             Assert.Equal(1, lMain.ClipboardList.SelectedIndex)
+            lMain.mnuEditSearch.PerformClick()
+            Assert.Equal("該当する文字列は見つかりませんでした。", lDialogs.Shown.Last())
+            Assert.Equal(1, lMain.ClipboardList.SelectedIndex)
+            ' An unclosed [ is no Like pattern: nothing matches.
             lMain.mnuEditSearch.PerformClick()
             Assert.Equal("該当する文字列は見つかりませんでした。", lDialogs.Shown.Last())
             Assert.Equal(1, lMain.ClipboardList.SelectedIndex)

@@ -70,7 +70,7 @@ Public Class StartExitTests
     End Sub
 
     <Fact>
-    Public Sub ErrorsAreAppendedToTheLogWithTheVersion()
+    Public Sub ErrorsAreAppendedToTheLogWithTheVersionAndYesRestartsWithANewMainWindow()
         Dim lLog As String = AppFolder(MyApplication.LogFileName)
         IO.File.Delete(lLog)
         MyApplication.ErrorLogOutPut(New InvalidOperationException("first failure"))
@@ -78,6 +78,20 @@ Public Class StartExitTests
         Dim lText As String = IO.File.ReadAllText(lLog)
         Assert.Contains("ClipLister.NET[" & MyApplication.GetVersion() & "]", lText)
         Assert.True(lText.IndexOf("first failure") < lText.IndexOf("second failure"))
+        ' The program's start (the application framework) running this main window.
+        Dim lProgram As Object = Global.ClipLister.NET.My.MyProject.Application
+        Dim lMainForm As Reflection.PropertyInfo = GetType(ApplicationServices.WindowsFormsApplicationBase).GetProperty("MainForm", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim lMain As FormMain = StartMain()
+        lMainForm.SetValue(lProgram, lMain)
+        Using lDialogs As New DialogAnswerer(DialogAnswerer.Press("Yes"))
+            Application.OnThreadException(New InvalidOperationException("unhandled failure"))
+            Assert.Single(lDialogs.Shown)
+        End Using
+        Assert.Contains("unhandled failure", IO.File.ReadAllText(lLog))
+        Assert.True(lMain.IsDisposed)
+        Dim lRestarted As FormMain = Track(CType(lMainForm.GetValue(lProgram), FormMain))
+        CopyByOtherProgram("after restart")
+        Assert.True(WaitFor(Function() TopText(lRestarted) = "after restart"))
     End Sub
 
 End Class

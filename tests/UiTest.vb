@@ -15,10 +15,7 @@ Public MustInherit Class UiTest
 
     Protected Sub New()
         IO.File.Delete(MyApplication.AppPath() & MyApplication.XMLFileName)
-        ' Reload takes every setting from the file (here: the defaults) but these two.
         Settings.Reload()
-        Settings.UseClipboardChainCheck = True
-        Settings.ClipboardChainCheckInterval = 10000000
         If IO.Directory.Exists(AppFolder("History")) Then
             IO.Directory.Delete(AppFolder("History"), True)
         End If

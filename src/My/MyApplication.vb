@@ -23,7 +23,13 @@ Namespace My
             ' On No, ExitApplication keeps its default of True and the application ends after this
             ' handler.
             If DR = Windows.Forms.DialogResult.Yes Then
-                MainForm.Close()
+                ' A new main form takes the place of the old one before it closes, so the
+                ' application goes on with the new one.
+                Dim mOldForm As Form = MainForm
+                MainForm = New FormMain
+                mOldForm.Close()
+                ' A close that the form cancels (minimize on close, exit confirmation) keeps it.
+                If Not mOldForm.IsDisposed Then MainForm = mOldForm
                 MainForm.Show()
                 ' Setting this to False keeps the process alive after the unhandled exception.
                 e.ExitApplication = False
