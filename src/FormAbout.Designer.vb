@@ -24,7 +24,7 @@ Partial Class FormAbout
     Private Sub InitializeComponent()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(FormAbout))
         Me.AppVer = New System.Windows.Forms.Label
-        Me.Copyrigh1 = New System.Windows.Forms.Label
+        Me.Copyright1 = New System.Windows.Forms.Label
         Me.ButtonOK = New System.Windows.Forms.Button
         Me.AppName = New System.Windows.Forms.Label
         Me.LinkMailCaption = New System.Windows.Forms.Label
@@ -46,16 +46,16 @@ Partial Class FormAbout
         Me.AppVer.Text = "ver.99.99.9999"
         Me.AppVer.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
-        'Copyrigh1
+        'Copyright1
         '
-        Me.Copyrigh1.AutoSize = True
-        Me.Copyrigh1.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Copyrigh1.Location = New System.Drawing.Point(65, 67)
-        Me.Copyrigh1.Name = "Copyrigh1"
-        Me.Copyrigh1.Size = New System.Drawing.Size(184, 14)
-        Me.Copyrigh1.TabIndex = 12
-        Me.Copyrigh1.Text = "Copyright (c) 2007-2009 Example Author"
-        Me.Copyrigh1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.Copyright1.AutoSize = True
+        Me.Copyright1.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Copyright1.Location = New System.Drawing.Point(65, 67)
+        Me.Copyright1.Name = "Copyright1"
+        Me.Copyright1.Size = New System.Drawing.Size(184, 14)
+        Me.Copyright1.TabIndex = 12
+        Me.Copyright1.Text = "Copyright (c) 2007-2009 Example Author"
+        Me.Copyright1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'ButtonOK
         '
@@ -141,7 +141,7 @@ Partial Class FormAbout
         Me.ClientSize = New System.Drawing.Size(314, 194)
         Me.ControlBox = False
         Me.Controls.Add(Me.AppVer)
-        Me.Controls.Add(Me.Copyrigh1)
+        Me.Controls.Add(Me.Copyright1)
         Me.Controls.Add(Me.ButtonOK)
         Me.Controls.Add(Me.AppName)
         Me.Controls.Add(Me.LinkMailCaption)
@@ -160,7 +160,7 @@ Partial Class FormAbout
 
     End Sub
     Friend WithEvents AppVer As System.Windows.Forms.Label
-    Friend WithEvents Copyrigh1 As System.Windows.Forms.Label
+    Friend WithEvents Copyright1 As System.Windows.Forms.Label
     Friend WithEvents ButtonOK As System.Windows.Forms.Button
     Friend WithEvents AppName As System.Windows.Forms.Label
     Friend WithEvents LinkMailCaption As System.Windows.Forms.Label

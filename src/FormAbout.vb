@@ -21,7 +21,7 @@ Public Class FormAbout
     Private Sub FormAbout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         LinkWeb.Text = webUrl
         LinkMail.Text = webMail
-        Copyrigh1.Text = My.Application.Info.Copyright
+        Copyright1.Text = My.Application.Info.Copyright
         AppVer.Text = MyApplication.GetVersion
     End Sub
 

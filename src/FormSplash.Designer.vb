@@ -27,7 +27,7 @@ Partial Class FormSplash
         Me.Panel1 = New System.Windows.Forms.Panel
         Me.Message = New System.Windows.Forms.Label
         Me.AppVer = New System.Windows.Forms.Label
-        Me.Copyrigh1 = New System.Windows.Forms.Label
+        Me.Copyright1 = New System.Windows.Forms.Label
         Me.AppName = New System.Windows.Forms.Label
         Me.AppLogo = New System.Windows.Forms.PictureBox
         Me.TimerBoot = New System.Windows.Forms.Timer(Me.components)
@@ -38,7 +38,7 @@ Partial Class FormSplash
         'Panel1
         '
         Me.Panel1.Controls.Add(Me.AppVer)
-        Me.Panel1.Controls.Add(Me.Copyrigh1)
+        Me.Panel1.Controls.Add(Me.Copyright1)
         Me.Panel1.Controls.Add(Me.AppName)
         Me.Panel1.Controls.Add(Me.AppLogo)
         Me.Panel1.Location = New System.Drawing.Point(0, 0)
@@ -68,16 +68,16 @@ Partial Class FormSplash
         Me.AppVer.Text = "ver.99.99.9999"
         Me.AppVer.TextAlign = System.Drawing.ContentAlignment.MiddleRight
         '
-        'Copyrigh1
+        'Copyright1
         '
-        Me.Copyrigh1.AutoSize = True
-        Me.Copyrigh1.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Copyrigh1.Location = New System.Drawing.Point(60, 21)
-        Me.Copyrigh1.Name = "Copyrigh1"
-        Me.Copyrigh1.Size = New System.Drawing.Size(184, 14)
-        Me.Copyrigh1.TabIndex = 21
-        Me.Copyrigh1.Text = "Copyright (c) 2007-2009 selrifen"
-        Me.Copyrigh1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.Copyright1.AutoSize = True
+        Me.Copyright1.Font = New System.Drawing.Font("Tahoma", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Copyright1.Location = New System.Drawing.Point(60, 21)
+        Me.Copyright1.Name = "Copyright1"
+        Me.Copyright1.Size = New System.Drawing.Size(184, 14)
+        Me.Copyright1.TabIndex = 21
+        Me.Copyright1.Text = "Copyright (c) 2007-2009 selrifen"
+        Me.Copyright1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'AppName
         '
@@ -126,7 +126,7 @@ Partial Class FormSplash
     End Sub
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
     Friend WithEvents AppVer As System.Windows.Forms.Label
-    Friend WithEvents Copyrigh1 As System.Windows.Forms.Label
+    Friend WithEvents Copyright1 As System.Windows.Forms.Label
     Friend WithEvents AppName As System.Windows.Forms.Label
     Friend WithEvents AppLogo As System.Windows.Forms.PictureBox
     Friend WithEvents Message As System.Windows.Forms.Label

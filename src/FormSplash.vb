@@ -1,7 +1,7 @@
 Public Class FormSplash
 
 	Private Sub FormSplash_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-		Me.Copyrigh1.Text = My.Application.Info.Copyright
+		Me.Copyright1.Text = My.Application.Info.Copyright
 		Me.AppVer.Text = MyApplication.GetVersion()
 		Location = GetDefaultLocation(Screen.PrimaryScreen)
 	End Sub

@@ -26,7 +26,7 @@ Public Class HelpTests
         Dim lShown() As String = Nothing
         Using New DialogAnswerer(Sub(aForm)
                                      With CType(aForm, FormAbout)
-                                         lShown = {.AppVer.Text, .Copyrigh1.Text, .LinkWeb.Text, .LinkMail.Text}
+                                         lShown = {.AppVer.Text, .Copyright1.Text, .LinkWeb.Text, .LinkMail.Text}
                                          .ButtonOK.PerformClick()
                                      End With
                                  End Sub)
