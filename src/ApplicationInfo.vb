@@ -38,10 +38,10 @@ Public Class ApplicationInfo
 
         ' The file name is appended without a separator, so AppPath() must end with one.
         Dim XMLPath As String = MyApplication.AppPath() + "ClipLister.NET.xml"
-        Dim FileInfomation As New System.IO.FileInfo(XMLPath)
+        Dim FileInformation As New System.IO.FileInfo(XMLPath)
         ' A missing file is not an error. Every setting then takes its field initializer
         ' default.
-        If FileInfomation.Exists = True Then
+        If FileInformation.Exists = True Then
             Dim XMLSerializer As System.Xml.Serialization.XmlSerializer = Nothing
             Dim FileStream As System.IO.FileStream = Nothing
             Try

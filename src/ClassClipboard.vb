@@ -414,17 +414,17 @@ Public Class ClassClipboard
       Case ClassClipboardItem.EnumValueType.IsFile
         ' -----------------------------------------------------------------------
         If aValue.Value.Count = aNewValue.Value.Count Then
-          Dim chk1 As String
-          Dim chk2 As Boolean
-          For Each chk1 In aValue.Value
-            chk2 = False
-            For Each chk3 As String In aNewValue.Value
-              If chk1 = chk3 Then
-                chk2 = True
+          Dim oldPath As String
+          Dim found As Boolean
+          For Each oldPath In aValue.Value
+            found = False
+            For Each newPath As String In aNewValue.Value
+              If oldPath = newPath Then
+                found = True
                 Exit For
               End If
             Next
-            If chk2 = False Then
+            If found = False Then
               Return False
             End If
           Next

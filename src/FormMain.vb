@@ -176,15 +176,15 @@ Public Class FormMain
 	End Sub
 
 	Private Sub FormMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-		Dim touse As Boolean = False
+		Dim mConfirmExit As Boolean = False
 		Select Case e.CloseReason
 			Case CloseReason.ApplicationExitCall
-				touse = iApplicationInfo.ExitAlert
+				mConfirmExit = iApplicationInfo.ExitAlert
 			Case CloseReason.UserClosing
 				' iFormCloseSelect tells a menu Exit apart from the title-bar close button. It is
 				' cleared so the next close is judged afresh.
 				If iFormCloseSelect Then
-					touse = iApplicationInfo.ExitAlert
+					mConfirmExit = iApplicationInfo.ExitAlert
 					iFormCloseSelect = False
 				Else
 					' With CloseIsMinimized set, the close button minimizes the window and the
@@ -193,7 +193,7 @@ Public Class FormMain
 						Me.WindowState = FormWindowState.Minimized
 						e.Cancel = True
 					Else
-						touse = iApplicationInfo.ExitAlert
+						mConfirmExit = iApplicationInfo.ExitAlert
 					End If
 				End If
 			' Owner, MDI, Task Manager and shutdown closes never ask for confirmation.
@@ -204,7 +204,7 @@ Public Class FormMain
 			Case CloseReason.None
 		End Select
 
-		If touse And Not e.Cancel Then
+		If mConfirmExit And Not e.Cancel Then
 			If MessageBox.Show( _
 				"終了します。よろしいですか。", _
 				"終了確認 - ClipLister.NET", _
@@ -278,7 +278,7 @@ Public Class FormMain
 		End If
 	End Sub
 
-	Private Sub ClipboardViewe_ClipboardChange(ByVal sender As Object, ByVal value As ClipboardItem) Handles ClipboardViewer.ChangeClipboard
+	Private Sub ClipboardViewer_ChangeClipboard(ByVal sender As Object, ByVal value As ClipboardItem) Handles ClipboardViewer.ChangeClipboard
 
 		' An empty clipboard or a read error only clears the status and selection. The history is
 		' left unchanged.
@@ -313,7 +313,7 @@ Public Class FormMain
 
 	Private Sub ClipboardViewer_GetClipboardError(ByVal sender As Object, ByVal ex As Exception) Handles ClipboardViewer.GetClipboardError
 		' A read error is handled the same way as an empty clipboard.
-		ClipboardViewe_ClipboardChange(sender, Nothing)
+		ClipboardViewer_ChangeClipboard(sender, Nothing)
 	End Sub
 
 	Private Sub HotKey_HotKeyPress(ByVal sender As Object, ByVal e As manalyLibrary.HotKey.HotKeyEventArgs) Handles HotKey.HotKeyPress
@@ -397,17 +397,17 @@ Public Class FormMain
 				' HistoryDirectory must match the Text, FileDrop and Image folders that
 				' DeleteHistory and the loaders use, and must end with a separator because it is
 				' joined by plain concatenation.
-				Dim mDirectroy As String = mBasePath & mItem.HistoryDirectory
+				Dim mDirectory As String = mBasePath & mItem.HistoryDirectory
 				Dim mFilename As String
 				Dim mCounter As Integer
-				IO.Directory.CreateDirectory(mDirectroy)
-				mFilename = mDirectroy & mItem.Timestamp.ToString("yyyyMMddHHmmss") & mItem.DefaultExt
+				IO.Directory.CreateDirectory(mDirectory)
+				mFilename = mDirectory & mItem.Timestamp.ToString("yyyyMMddHHmmss") & mItem.DefaultExt
 				mCounter = 0
 				' Name clashes get a counter suffix. If the stamp T already exists as a file, the
 				' next files become T_1, then T_2, each before the extension.
 				Do While IO.File.Exists(mFilename)
 					mCounter += 1
-					mFilename = mDirectroy & mItem.Timestamp.ToString("yyyyMMddHHmmss") & "_" & mCounter.ToString & mItem.DefaultExt
+					mFilename = mDirectory & mItem.Timestamp.ToString("yyyyMMddHHmmss") & "_" & mCounter.ToString & mItem.DefaultExt
 				Loop
 				mItem.Save(mFilename)
 				' The file times carry the entry timestamp, because the loaders read LastWriteTime
@@ -737,7 +737,7 @@ Public Class FormMain
 		Try
 			' The clipboard is read now and passed through the change handler, so the same
 			' duplicate merging applies.
-			ClipboardViewe_ClipboardChange(sender, ClipboardViewer.GetClipboardItem(Now()))
+			ClipboardViewer_ChangeClipboard(sender, ClipboardViewer.GetClipboardItem(Now()))
 		Catch ex As ClipboardViewerNotSupportedException
 			MessageBox.Show( _
 				"対象外の形式のため、値を履歴管理できません。", _
@@ -905,7 +905,7 @@ Public Class FormMain
 				mItem = ClipboardViewer.GetClipboardItem(Now())
 			Catch ex As ClipboardViewerException
 			End Try
-			ClipboardViewe_ClipboardChange(sender, mItem)
+			ClipboardViewer_ChangeClipboard(sender, mItem)
 		End If
 		ClipboardViewer.Enabled = Not ClipboardViewer.Enabled
 
@@ -955,25 +955,25 @@ Public Class FormMain
 
 			Do While True
 				If mUseExtraMode Then
-					Dim xEx As FormOptionEx
-					xEx = New FormOptionEx
-					With xEx
+					Dim mFormOptionEx As FormOptionEx
+					mFormOptionEx = New FormOptionEx
+					With mFormOptionEx
 						.Icon = Me.Icon
 						.Location = Me.Location
 						mDialogResult = .ShowDialog(Me)
 						.Dispose()
 					End With
-					xEx = Nothing
+					mFormOptionEx = Nothing
 				Else
-					Dim xNor As FormOption
-					xNor = New FormOption
-					With xNor
+					Dim mFormOption As FormOption
+					mFormOption = New FormOption
+					With mFormOption
 						.Icon = Me.Icon
 						.Location = Me.Location
 						mDialogResult = .ShowDialog(Me)
 						.Dispose()
 					End With
-					xNor = Nothing
+					mFormOption = Nothing
 				End If
 				Select Case mDialogResult
 					Case DialogResult.OK

@@ -64,10 +64,10 @@ Public Class FormOption
     ''' Shared by all three radios. The history count only matters when the tray icon is used.
     ''' </summary>
     Private Sub optUseNotifyIconNone_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles optUseNotifyIconNone.CheckedChanged, optUseNotifyIconMinimized.CheckedChanged, optUseNotifyIconAlways.CheckedChanged
-        Dim iUSeNotifyIcon As Boolean = optUseNotifyIconMinimized.Checked Or optUseNotifyIconAlways.Checked
-        lblHistory.Enabled = iUSeNotifyIcon
-        txtHistory.Enabled = iUSeNotifyIcon
-        lblHistoryRange.Enabled = iUSeNotifyIcon
+        Dim lUseNotifyIcon As Boolean = optUseNotifyIconMinimized.Checked Or optUseNotifyIconAlways.Checked
+        lblHistory.Enabled = lUseNotifyIcon
+        txtHistory.Enabled = lUseNotifyIcon
+        lblHistoryRange.Enabled = lUseNotifyIcon
     End Sub
 
     Private Sub txtHistory_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles txtHistory.Validating

@@ -162,7 +162,7 @@ Public Class FormOptionEx
 #End Region
 
 #Region "Event Procedure - Form"
-    Private Sub FormOption_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
+    Private Sub FormOptionEx_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' The items must exist before Clear sets SelectedItem, or no hot key is shown as selected.
         Me.CreateHotKeyCodes()
         Me.Clear()
@@ -245,12 +245,12 @@ Public Class FormOptionEx
 
 #End Region
 
-#Region "Conttrol event"
+#Region "Control event"
     ''' <summary>
     ''' This closes with Retry instead of OK and writes nothing to the settings, so the caller can
     ''' tell it apart from confirm and cancel.
     ''' </summary>
-    Private Sub ExtraMode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SimpleMode.Click
+    Private Sub SimpleMode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SimpleMode.Click
         Me.DialogResult = Windows.Forms.DialogResult.Retry
         Me.Close()
     End Sub

@@ -193,7 +193,7 @@ Public Class FormQuickView
         Reset()
     End Sub
 
-    Private Sub FormQuickViewn_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub FormQuickView_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         ' Only Normal-state sizes are saved, so maximising keeps the restore size.
         If iFormLoadComplete AndAlso Me.WindowState = FormWindowState.Normal Then
             iApplicationInfo.QuickViewFormStatus.Size = Me.Size

@@ -691,13 +691,13 @@ Public Class ClipboardItemBitmap
         Me.iValue.Save(lStream, Drawing.Imaging.ImageFormat.Bmp)
         Dim lTargetBytes() As Byte = lStream.ToArray()
 
-        Dim lMd5ProScv As New MD5CryptoServiceProvider()
-        Dim lResult2() As Byte = lMd5ProScv.ComputeHash(lTargetBytes)
-        Dim lBuilder As New System.Text.StringBuilder(lResult2.Length)
-        For i As Integer = 0 To lResult2.Length - 1
+        Dim lMd5 As New MD5CryptoServiceProvider()
+        Dim lHashBytes() As Byte = lMd5.ComputeHash(lTargetBytes)
+        Dim lBuilder As New System.Text.StringBuilder(lHashBytes.Length)
+        For i As Integer = 0 To lHashBytes.Length - 1
             ' "X2" writes each byte as two uppercase hex digits. The 16 MD5 bytes therefore
             ' give 32 characters.
-            lBuilder.Append(lResult2(i).ToString("X2"))
+            lBuilder.Append(lHashBytes(i).ToString("X2"))
         Next
         Return lBuilder.ToString()
     End Function
