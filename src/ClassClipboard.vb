@@ -186,10 +186,10 @@ Public Class ClassClipboardItem
           Next
 
           If fileLength > 0 Then
-            Return New DataObject(DataFormats.FileDrop, CType(ret, Object))
+            Return New DataObject(DataFormats.FileDrop, ret)
           Else
             ' どのファイルも存在しなかった.
-            Return New DataObject(DataFormats.Text, CType(Text(), Object))
+            Return New DataObject(DataFormats.Text, Text())
           End If
 
         Else
@@ -322,7 +322,7 @@ Public Class ClassClipboard
     Try
       ' Passing True keeps the data on the clipboard after the application exits. Unless it equals
       ' the stored item, the next tick reports it through Change.
-      System.Windows.Forms.Clipboard.SetDataObject(CObj(aNewValue), True)
+      System.Windows.Forms.Clipboard.SetDataObject(aNewValue, True)
     Catch ex As System.Exception
       ret = False
     End Try

@@ -1010,8 +1010,7 @@ Public Class FormMain
 			Exit Sub
 		End If
 		Try
-			Dim mProcess As Process = Process.Start(mReadMe)
-			mProcess = Nothing
+			Process.Start(mReadMe)
 		Catch ex As Exception
 			MessageBox.Show( _
 				"ReadMe 表示時にエラーが発生しました。" & vbCrLf & vbCrLf & ex.Message, _

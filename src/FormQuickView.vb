@@ -166,7 +166,7 @@ Public Class FormQuickView
                     ' Turns HTCLIENT into HTCAPTION while the left button is down. This lets a
                     ' drag anywhere in the client area move the window, but only in the Normal
                     ' state.
-                    If Not (m.Result.ToInt32() <> 1) And _
+                    If m.Result.ToInt32() = 1 And _
                             Convert.ToBoolean(GetAsyncKeyState(&H1) And &H8000) And _
                             Me.WindowState = FormWindowState.Normal Then
                         m.Result = New IntPtr(2)

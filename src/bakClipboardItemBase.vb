@@ -791,8 +791,7 @@ Public Class ClipboardItemText
 
     Public Overrides ReadOnly Property ShortText() As String
         Get
-            Dim lValue As String = Me.ToString()
-            Return lValue
+            Return Me.ToString()
         End Get
     End Property
 
