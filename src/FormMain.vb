@@ -471,8 +471,7 @@ Public Class FormMain
 		For Each mFilename As String In mFiles
 			Dim mReader As IO.StreamReader = Nothing
 			Try
-				' Code page 65001 is UTF-8.
-				mReader = New IO.StreamReader(mFilename, System.Text.Encoding.GetEncoding(65001))
+				mReader = New IO.StreamReader(mFilename, System.Text.Encoding.UTF8)
 				Dim mValue As String = mReader.ReadToEnd
 				Dim mTimestamp As DateTime = System.IO.File.GetLastWriteTime(mFilename)
 				Dim mItem As New ClipboardItemText(mValue, mTimestamp)
@@ -497,7 +496,7 @@ Public Class FormMain
 		For Each mFilename As String In mFiles
 			Dim mReader As IO.StreamReader = Nothing
 			Try
-				mReader = New IO.StreamReader(mFilename, System.Text.Encoding.GetEncoding(65001))
+				mReader = New IO.StreamReader(mFilename, System.Text.Encoding.UTF8)
 				Dim mFiledrops As New ArrayList
 				Dim mDataOne As String
 				' Each line is one path. Only paths that still exist are kept, and a file with

@@ -167,7 +167,7 @@ Public Class FormQuickView
                     ' drag anywhere in the client area move the window, but only in the Normal
                     ' state.
                     If m.Result.ToInt32() = 1 And _
-                            Convert.ToBoolean(GetAsyncKeyState(&H1) And &H8000) And _
+                            Convert.ToBoolean(GetAsyncKeyState(Keys.LButton) And &H8000) And _
                             Me.WindowState = FormWindowState.Normal Then
                         m.Result = New IntPtr(2)
                     End If

@@ -87,7 +87,7 @@ Public Class MyApplication
 			Try
 				' Appends as UTF-8; failures are swallowed so logging never throws out of an error
 				' handler.
-				sw = New StreamWriter(AppPath() & LogFileName, True, Encoding.GetEncoding(65001))
+				sw = New StreamWriter(AppPath() & LogFileName, True, Encoding.UTF8)
 				With sw
 					.WriteLine("--------------------------------------------------")
 					.WriteLine(Now.ToString())

@@ -486,8 +486,7 @@ Public Class ClipboardItemFileDrop
         Dim lStream As StreamWriter = Nothing
         Try
             ' The second argument True appends to an existing file instead of replacing it.
-            ' Code page 65001 is UTF-8.
-            lStream = New StreamWriter(aSavePath, True, System.Text.Encoding.GetEncoding(65001))
+            lStream = New StreamWriter(aSavePath, True, System.Text.Encoding.UTF8)
             lStream.Write(Me.Text)
 
         Finally
@@ -809,8 +808,8 @@ Public Class ClipboardItemText
     Public Overrides Sub Save(ByVal aSavePath As String)
         Dim lStream As StreamWriter = Nothing
         Try
-            ' Appends to an existing file, encoded as UTF-8 (code page 65001).
-            lStream = New StreamWriter(aSavePath, True, System.Text.Encoding.GetEncoding(65001))
+            ' Appends to an existing file, encoded as UTF-8.
+            lStream = New StreamWriter(aSavePath, True, System.Text.Encoding.UTF8)
             lStream.Write(Me.Text)
 
         Finally
