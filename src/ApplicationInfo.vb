@@ -37,7 +37,7 @@ Public Class ApplicationInfo
         Dim AInfo As ApplicationInfo = Nothing
 
         ' The file name is appended without a separator, so AppPath() must end with one.
-        Dim XMLPath As String = MyApplication.AppPath() + "ClipLister.NET.xml"
+        Dim XMLPath As String = MyApplication.AppPath() + MyApplication.XMLFileName
         Dim FileInformation As New System.IO.FileInfo(XMLPath)
         ' A missing file is not an error. Every setting then takes its field initializer
         ' default.
@@ -75,7 +75,7 @@ Public Class ApplicationInfo
     Private Function XMLWrite() As Boolean
         Dim ReturnValue As Boolean = True
 
-        Dim XMLPath As String = MyApplication.AppPath() + "ClipLister.NET.xml"
+        Dim XMLPath As String = MyApplication.AppPath() + MyApplication.XMLFileName
 
         Dim XMLSerializer As System.Xml.Serialization.XmlSerializer = Nothing
         Dim FileStream As System.IO.FileStream = Nothing

@@ -375,7 +375,7 @@ Public Class FormMain
 	''' <summary>個別ファイル保存</summary>
 	Private Sub SaveHistory()
 
-		Dim mBasePath As String = MyApplication.AppPath() & "History\"
+		Dim mBasePath As String = MyApplication.AppPath() & MyApplication.HistoryDirectory
 		Dim mCount As Integer = 0
 		For Each mItem As ClipboardItem In ClipboardList.Items
 			Try
@@ -998,7 +998,7 @@ Public Class FormMain
 	End Sub
 
 	Private Sub mnuHelpReadMe_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelpReadMe.Click
-		Dim mReadMe As String = MyApplication.AppPath() & "ReadMe.txt"
+		Dim mReadMe As String = MyApplication.AppPath() & MyApplication.ReadMeFileName
 		If Not IO.File.Exists(mReadMe) Then
 			MessageBox.Show( _
 				"ReadMeファイルが見つかりません。", _

@@ -107,7 +107,7 @@ Public Class MyApplication
 
 	Public Shared Function GetVersion() As String
 		With Assembly.GetExecutingAssembly().GetName().Version()
-			Return "ver." & .Major.ToString & "." & .Minor.ToString & "β3" & " (" & .Build.ToString & ")"
+			Return "ver." & .Major.ToString & "." & .Minor.ToString & BetaVersion & " (" & .Build.ToString & ")"
 		End With
 	End Function
 End Class
